@@ -191,7 +191,7 @@ Public Class Clock
             lastSecond = _dateTime.Second
             OnTimeChanged(New EventArgs)
         End If
-        lblTime.Text = Date.Now.ToShortTimeString()
+        lblTime.Text = _dateTime.ToShortTimeString()
 
 
     End Sub
@@ -224,6 +224,16 @@ Public Class Clock
         lblTime.Text = dateTime.ToShortTimeString()
 
 
+    End Sub
+
+    ''' <summary>
+    ''' Sets the clock's rectangle to the largest square at (0, 0) that fits the client area, and
+    ''' the clock's radius to half its side.
+    ''' </summary>
+    Private Sub SetClockRectangle()
+        Dim side As Single = Min(Me.ClientSize.Width, Me.ClientSize.Height)
+        _rect = New RectangleF(0, 0, side, side)
+        _radius = side / 2
     End Sub
 
     ''' <summary>

@@ -55,6 +55,7 @@ End Enum
 Public Enum PaintObject
     Pen
     Brush
+    Clock
 End Enum
 
 #End Region
