@@ -44,6 +44,7 @@ Public Class Center
     End Sub
 
     Protected Overrides Function CreateBasePath() As GraphicsPath
+        If _style = CenterStyle.Custom Then Return Nothing
         Dim path As New GraphicsPath
         Select Case _style
             Case CenterStyle.Regular
@@ -60,9 +61,6 @@ Public Class Center
                     points(i) = Clock.GetPoint(PointF.Empty, i * 2 * Math.PI / count, r)
                 Next
                 path.AddPolygon(points)
-            Case Else
-                path.Dispose()
-                Return Nothing
         End Select
         Return path
     End Function

@@ -119,6 +119,7 @@ Public Class Hand
 
     Protected Overrides Function CreateBasePath() As GraphicsPath
         Dim tail As Single = ClockRadius * _relativeTail
+        If _style = HandStyle.Custom Then Return Nothing
         Dim path As New GraphicsPath
         Select Case _style
             Case HandStyle.Regular
@@ -127,9 +128,6 @@ Public Class Hand
             Case HandStyle.Pointed
                 ' As wide as the bar at the tail, narrowing to a point at the tip.
                 path.AddPolygon(New PointF() {New PointF(-_width / 2, tail), New PointF(_width / 2, tail), New PointF(0, -Radius)})
-            Case Else
-                path.Dispose()
-                Return Nothing
         End Select
         Return path
     End Function

@@ -95,6 +95,7 @@ Public Class Marker
 
     Protected Overrides Function CreateBasePath() As GraphicsPath
         Dim length As Single = ClockRadius * _relativeLength
+        If _style = MarkerStyle.Custom Then Return Nothing
         Dim path As New GraphicsPath
         Select Case _style
             Case MarkerStyle.Regular
@@ -106,9 +107,6 @@ Public Class Marker
             Case MarkerStyle.Triangle
                 ' Its base on Radius, its point toward the center.
                 path.AddPolygon(New PointF() {New PointF(-length / 2, -Radius), New PointF(length / 2, -Radius), New PointF(0, length - Radius)})
-            Case Else
-                path.Dispose()
-                Return Nothing
         End Select
         Return path
     End Function
