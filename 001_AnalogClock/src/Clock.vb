@@ -561,7 +561,7 @@ Public Class Clock
         End Get
         Set(ByVal Value As Integer)
             ' The message lists the divisors of 100 between 1 and 100.
-            If (Value > 100 OrElse Value < 1) AndAlso (IEEERemainder(100, Value) <> 0.0) Then
+            If (Value > 100 OrElse Value < 1) OrElse (IEEERemainder(100, Value) <> 0.0) Then
                 Dim message As New StringBuilder
                 message.AppendLine("The value should be in the range 1 to 100 and must divide 100 without a remainder.")
                 message.AppendLine("Example:")
@@ -776,7 +776,7 @@ Public Class Clock
             Try
                 marker.Paint(e)
             Catch ex As Exception
-
+                Throw
             End Try
         Next
         OnSmallMarkersPainted(e)

@@ -69,10 +69,10 @@ Public Enum BorderStyles
     FixedSingle = 2
     RoundFrame = 4
     ''' <summary>
-    ''' Combined values are unions of the single flags. 5 is Round Or RoundFrame (1 + 4), and 6
+    ''' Combined values are unions of the single flags. 3 is Round Or FixedSingle (1 + 2), and 6
     ''' is FixedSingle Or RoundFrame (2 + 4).
     ''' </summary>
-    RoundFixedSingle = 5
+    RoundFixedSingle = 3
     FixedSingleRoundFrame = 6
 End Enum
 

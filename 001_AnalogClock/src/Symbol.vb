@@ -189,9 +189,9 @@ Public Class Symbol
 #Region " Methods "
 
     Public Sub New(ByVal name As [String], ByVal clockRadius As Single, ByVal relativeRadius As Single, ByVal angle As Single, ByVal index As Int32, ByVal offset As Point)
-        ' Defaults are text from Numerics(index), visible and upright, Numeric style, and
-        ' system default rendering.
-        Me.New(name, angle, Numerics(index), New Font("Engravers MT", 9.75F, FontStyle.Bold), Color.Black, offset, index, True, True, SymbolStyle.Numeric, clockRadius, relativeRadius, TextRenderingHint.SystemDefault, Nothing)
+        ' Defaults are text from Numerics(index), the default font, visible and upright, Numeric
+        ' style, and system default rendering.
+        Me.New(name, angle, Numerics(index), Nothing, Color.Black, offset, index, True, True, SymbolStyle.Numeric, clockRadius, relativeRadius, TextRenderingHint.SystemDefault, Nothing)
     End Sub
 
     ''' <summary>
@@ -300,6 +300,7 @@ Public Class Symbol
             End If
 
         Catch exc As Exception
+            Throw
         End Try
     End Sub
 

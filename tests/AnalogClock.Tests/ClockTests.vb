@@ -104,7 +104,14 @@ Public Class ClockTests
         Assert.False(IsRed(bitmap, 0, 0))
         Assert.True(IsRed(bitmap, 0, 99) OrElse IsRed(bitmap, 0, 100))
 
-        Assert.Throws(Of InvalidEnumArgumentException)(Sub() Clock.BorderStyle = BorderStyles.Round Or BorderStyles.FixedSingle)
+        ' Round with the square frame: the rim's circle is not drawn.
+        Clock.BorderStyle = BorderStyles.RoundFixedSingle
+        Assert.False(Clock.Region.IsVisible(2, 2))
+        bitmap = Render()
+        Assert.True(IsRed(bitmap, 0, 100))
+        Assert.False(Enumerable.Range(25, 10).Any(Function(i) IsRed(bitmap, i, i)))
+
+        Assert.Throws(Of InvalidEnumArgumentException)(Sub() Clock.BorderStyle = BorderStyles.Round Or BorderStyles.RoundFrame)
     End Sub
 
     <Fact>
