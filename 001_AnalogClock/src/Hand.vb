@@ -118,8 +118,8 @@ Public Class Hand
     End Sub
 
     Protected Overrides Function CreateBasePath() As GraphicsPath
-        Dim tail As Single = ClockRadius * _relativeTail
         If _style = HandStyle.Custom Then Return Nothing
+        Dim tail As Single = ClockRadius * _relativeTail
         Dim path As New GraphicsPath
         Select Case _style
             Case HandStyle.Regular

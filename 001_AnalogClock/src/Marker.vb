@@ -94,8 +94,8 @@ Public Class Marker
     End Sub
 
     Protected Overrides Function CreateBasePath() As GraphicsPath
-        Dim length As Single = ClockRadius * _relativeLength
         If _style = MarkerStyle.Custom Then Return Nothing
+        Dim length As Single = ClockRadius * _relativeLength
         Dim path As New GraphicsPath
         Select Case _style
             Case MarkerStyle.Regular
