@@ -355,7 +355,7 @@ Public Class SymbolConverter
                 ci = GetType(Symbol).GetConstructor(New Type() {GetType([String]), GetType(Single), GetType([String]), GetType(Font), GetType(Color), GetType(Point), GetType(Int32), GetType([Boolean]), GetType([Boolean]), GetType(SymbolStyle), GetType(Single), GetType(Single), GetType(TextRenderingHint), GetType([Object])})
                 ' Argument order must match the full constructor's parameters, including
                 ' ClockRadius before RelativeRadius.
-                If Not ci Is Nothing Then id = New InstanceDescriptor(DirectCast(ci, MemberInfo), New [Object]() {s.Name, s.Angle, s.Text, s.Font, s.Color, s.Offset, s.Index, s.Visible, s.Upright, s.Style, s.ClockRadius, s.RelativeRadius, s.Rendering, s.Tag}, True)
+                If Not ci Is Nothing Then id = New InstanceDescriptor(ci, New [Object]() {s.Name, s.Angle, s.Text, s.Font, s.Color, s.Offset, s.Index, s.Visible, s.Upright, s.Style, s.ClockRadius, s.RelativeRadius, s.Rendering, s.Tag}, True)
                 ' If that constructor is not found, the call falls through to the string and
                 ' base conversions.
                 If Not id Is Nothing Then Return id
