@@ -135,10 +135,9 @@ Public Class Clock
         ' Screen Y grows downward, so the sine term is subtracted to make positive angles
         ' point up. With center (100,100), radius 50 and angle 0 the result is (150,100); with
         ' angle Pi/2 it is (100,50).
-        Dim y As Single = startPoint.Y - sin(angle) * radius
-        Dim x As Single = startPoint.X + cos(angle) * radius
-        Dim p As New PointF(x, y)
-        Return p
+        Dim y As Single = startPoint.Y - Sin(angle) * radius
+        Dim x As Single = startPoint.X + Cos(angle) * radius
+        Return New PointF(x, y)
     End Function
 
 #End Region
