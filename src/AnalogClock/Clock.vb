@@ -681,7 +681,7 @@ Public Class Clock
         UpdateTime()
     End Sub
 
-    Private Sub Clock1_EnabledChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.EnabledChanged
+    Private Sub Clock_EnabledChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.EnabledChanged
         ' Disabling the control stops the clock, and enabling it restarts the clock through
         ' the Running setter.
         Me.Running = Me.Enabled
