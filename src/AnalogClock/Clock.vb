@@ -13,7 +13,7 @@ Imports System.Windows.Forms.Design
 ''' </summary>
 <Description("Displays analog clock.")> _
 <DebuggerNonUserCode()> _
-<DebuggerDisplay("DateTime = {DateTime}")> _
+<DebuggerDisplay("DateTime = {Value}")> _
 <DefaultEvent("TimeChanged")> _
 <DefaultProperty("Name")> _
 <DefaultBindingProperty("UtcOffset")> _
